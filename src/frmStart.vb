@@ -1224,7 +1224,7 @@ Public Class frmStart
         For Z = 0 To LINECOUNT
             ' Every line gets 80 spaces so the Mid writes have room. Items(Z) replaces and does
             ' not add, so it needs the designer's LINECOUNT + 1 = 25 items.
-            txtLCD.Items(Z) = Space(80)
+            txtLCD.Items(Z) = Strings.Space(80)
         Next Z
         txtLCD.Text = ""
         txtLCD.EndUpdate()
@@ -1237,7 +1237,7 @@ Public Class frmStart
         For Z = 1 To LINECOUNT
             txtLCD.Items(Z - 1) = txtLCD.Items(Z)
         Next Z
-        txtLCD.Items(LINECOUNT) = Space(80)
+        txtLCD.Items(LINECOUNT) = Strings.Space(80)
         mZPos = mZPos - 1
     End Sub
 

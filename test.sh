@@ -1,0 +1,22 @@
+#!/usr/bin/env bash
+# Builds the tool and runs all tests on a clean checkout. Installs the Debian packages they need
+# when missing, and runs the tests under Xvfb when there is no display.
+set -euo pipefail
+cd "$(dirname "$0")"
+need=
+for p in mono-complete xvfb xauth; do
+  dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
+done
+if [ -n "$need" ]; then
+  apt-get update -qq
+  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need
+fi
+dotnet build ServTool09.slnx
+# The tests keep the tool's saved settings (Mono's registry folder) in a home of their own.
+export DOTNET_CLI_HOME="$HOME" NUGET_PACKAGES="${NUGET_PACKAGES:-$HOME/.nuget/packages}"
+export HOME=$(mktemp -d)
+if [ -n "${DISPLAY:-}" ]; then
+  dotnet test ServTool09.slnx --no-build
+else
+  xvfb-run -a -s "-screen 0 1280x1024x24" dotnet test ServTool09.slnx --no-build
+fi

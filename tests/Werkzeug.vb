@@ -1,0 +1,28 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Shows frmStart as a user meets it, with the saved port setting pointed at the test's own port
+''' so that no test opens the machine's serial port.
+''' </summary>
+Friend Module Werkzeug
+    Public ReadOnly TestPort As String = IO.Path.Combine(IO.Path.GetTempPath, "servtool-test-port")
+
+    Public Function Starte(Optional Port As String = Nothing) As frmStart
+        SaveSetting("ServTool", "Startup", "Portname", If(Port, TestPort))
+        Dim f As New frmStart
+        Using New Dialoge
+            f.Show()
+            Application.DoEvents()
+        End Using
+        Return f
+    End Function
+
+    ''' <summary>Lets the form's timers and dialogs run while a condition is awaited.</summary>
+    Public Sub Warte(Bis As Func(Of Boolean), Optional Sekunden As Integer = 10)
+        Dim Ende = Now.AddSeconds(Sekunden)
+        Do Until Bis() OrElse Now > Ende
+            Application.DoEvents()
+            Threading.Thread.Sleep(20)
+        Loop
+    End Sub
+End Module
