@@ -88,8 +88,9 @@ Public Class frmStart
             Comm1.Handshake = CInt(GetSetting("ServTool", "Startup", "Handshake", CStr(Comm1.Handshake)))
             Comm1.BaudRate = GetSetting("ServTool", "Startup", "Baudrate", Comm1.BaudRate)
             cboComPort.Text = Comm1.PortName
-            ' OpenComPort takes the baud rate from cboBaudRate and forces XOn/XOff, so the
-            ' handshake and baud restored above do not survive the open.
+            cboBaudRate.Text = Comm1.BaudRate
+            ' OpenComPort takes port and baud from the combos and forces XOn/XOff, so the
+            ' handshake restored above does not survive the open.
             btnComOpen_Click(sender, e)
 
             If Comm1.IsOpen Then
@@ -158,7 +159,7 @@ Public Class frmStart
 
         End If
         SaveSetting("ServTool", "Startup", "Portname", Comm1.PortName)
-        SaveSetting("ServTool", "Startup", "Handhake", CStr(Comm1.Handshake))
+        SaveSetting("ServTool", "Startup", "Handshake", CStr(Comm1.Handshake))
         SaveSetting("ServTool", "Startup", "Baudrate", Comm1.BaudRate)
 
 
@@ -263,7 +264,7 @@ Public Class frmStart
         End If
         SaveSetting("ServTool", "Startup", "Portname", Comm1.PortName)
         SaveSetting("ServTool", "Startup", "Portname", Comm1.PortName)
-        SaveSetting("ServTool", "Startup", "Handhake", CStr(Comm1.Handshake))
+        SaveSetting("ServTool", "Startup", "Handshake", CStr(Comm1.Handshake))
         SaveSetting("ServTool", "Startup", "Baudrate", Comm1.BaudRate)
         SaveSetting("ServTool", "Startup", "Portname", Comm1.PortName)
         If antwort = MsgBoxResult.Yes Then
@@ -335,7 +336,7 @@ Public Class frmStart
                 ' about 1920 characters arrive per second, so one 10 ms poll sees up to about 19.
                 Do While Len(Puff) < 68
                     System.Threading.Thread.Sleep(10)
-                    Puff3 = Comm1.ReadExisting
+                    Puff3 = If(Comm1.BytesToRead > 0, Comm1.ReadExisting, "")
                     LogFileWrite("LESEN: " & Puff3 & vbCrLf)
                     If Puff3 = "" Then
                         MsgBox("TIMEOUT ERROR READ BLOCK", MsgBoxStyle.Exclamation)
@@ -432,13 +433,13 @@ Public Class frmStart
             txtSerial.Text = txtSerial.Text & "W"
             System.Threading.Thread.Sleep(200)
             Puffer = Comm1.ReadTo("W") ' waiting for answer
-            Puffer = Puffer & Comm1.ReadExisting
+            Puffer = Puffer & If(Comm1.BytesToRead > 0, Comm1.ReadExisting, "")
             txtSerial.Text = txtSerial.Text & Puffer
 
             Comm1.Write(Chr(6))
             System.Threading.Thread.Sleep(100)
             Puffer = Comm1.ReadTo(Chr(6)) ' waiting for answer
-            Puffer = Puffer & Comm1.ReadExisting
+            Puffer = Puffer & If(Comm1.BytesToRead > 0, Comm1.ReadExisting, "")
             txtSerial.Text = txtSerial.Text & "<ACK>"
             Comm1.DiscardInBuffer()
 
@@ -1298,7 +1299,6 @@ Public Class frmStart
             ' Only port name and baud come from the combos; parity, data bits, stop bits and
             ' handshake are fixed here, replacing the designer's Even parity.
             With Comm1
-                .ParityReplace = 59 '  ";"c
                 .PortName = cboComPort.Text
                 ' CInt throws on empty or non-numeric text; the Catch shows it and marks picOpen
                 ' red.
@@ -1444,12 +1444,13 @@ Public Class frmStart
         Dim Rest As String
         Dim Betrag As String
 
-        ' Example: lblFirmVor 1 and lblFirmNach 44 give "256.44".
+        ' Example: lblFirmVor 1 and lblFirmNach 44 give firmware 300, shown as " 003.00", the form
+        ' ZerlegSatz shows and ParamFileSave and DoSend read.
         Prozent = Val(lblFirmVor.Text) * 256
         Preis = Val(lblFirmNach.Text)
-        Betrag = Strings.Format(Prozent, "000")
-        Rest = Strings.Format(Preis, "00")
-        lblFirm.Text = Betrag & "." & Rest
+        Betrag = Strings.Format(Prozent + Preis, "00000")
+        Rest = Strings.Right(Betrag, 2)
+        lblFirm.Text = " " & Strings.Left(Betrag, 3) & "." & Rest
     End Sub
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
