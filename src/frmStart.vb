@@ -364,6 +364,7 @@ Public Class frmStart
                     LogFileWrite("SCHREIBEN: ACK" & vbCrLf)
                     Fehler = False
                     SchreibVersuch = 0
+                    Satz = Satz & Puff3
                 Else
                     Comm1.Write(Chr(21))
                     LogFileWrite("SCHREIBEN: NAK" & vbCrLf)
@@ -377,7 +378,6 @@ Public Class frmStart
                         Exit Sub
                     End If
                 End If
-                Satz = Satz & Puff3
                 System.Threading.Thread.Sleep(20)
             Loop Until Block = "F:" And Fehler = False
             ZerlegSatz(Satz)

@@ -2,7 +2,7 @@
 
 ''' <summary>
 ''' Shows frmStart as a user meets it, with the saved port setting pointed at the test's own port
-''' so that no test opens the machine's serial port.
+''' so that no test opens the machine's serial port, and clicks through it.
 ''' </summary>
 Friend Module Werkzeug
     Public ReadOnly TestPort As String = IO.Path.Combine(IO.Path.GetTempPath, "servtool-test-port")
@@ -15,6 +15,18 @@ Friend Module Werkzeug
             Application.DoEvents()
         End Using
         Return f
+    End Function
+
+    ''' <summary>Clicks a button or toolbar button and returns the texts of the dialogs it opened.</summary>
+    Public Function Klicke(Knopf As Object, ParamArray Antworten() As String) As String
+        Using d As New Dialoge(Antworten)
+            Knopf.PerformClick()
+            Return d.Alle
+        End Using
+    End Function
+
+    Public Function Laden(f As frmStart, Datei As String, ParamArray Antworten() As String) As String
+        Return Klicke(f.btnParamdateiLesen, {"Yes", Datei}.Concat(Antworten).ToArray)
     End Function
 
     ''' <summary>Lets the form's timers and dialogs run while a condition is awaited.</summary>

@@ -1,0 +1,42 @@
+Public Class TerminalTests
+    Private Const Esc As String = ChrW(27)
+
+    Private Shared Sub ZeigeTerminal(f As frmStart)
+        f.TabControl1.SelectedTab = f.tabTerminal
+        f.txtLCD.Focus()
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub TerminalZeigtEchoUndLoescht()
+        Using k As New Kabel, f = Starte(k.Port)
+            ZeigeTerminal(f)
+            Assert.True(f.timRec.Enabled)
+            ' Keys typed in any control reach the form first (KeyPreview).
+            Dim Taste = GetType(Form).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            For Each c In "hallo"
+                Taste.Invoke(f, {New KeyPressEventArgs(c)})
+            Next
+            Warte(Function() CStr(f.txtLCD.Items(0)).StartsWith("hallo"))
+            Assert.Equal("hallo".PadRight(80), f.txtLCD.Items(0))
+            f.cmdTextClear.PerformClick()
+            Assert.Equal(Space(80), f.txtLCD.Items(0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub MonitorZeigtBildschirmeDesGeraets()
+        Using k As New Kabel, f = Starte(k.Port)
+            ZeigeTerminal(f)
+            f.cmdDiagnose.PerformClick()
+            Assert.Equal("Monitor-mode on  ", f.sbrMeldung.Text)
+            Warte(Function() CStr(f.txtLCD.Items(3)).Contains("Count 2"))
+            Assert.Equal("  Type 01  Parameter version 7B  Firmware 012C", CStr(f.txtLCD.Items(1)).TrimEnd)
+            Assert.Equal("  Count 2", CStr(f.txtLCD.Items(3)).TrimEnd)
+            f.cmdDiagnose.PerformClick()
+            Assert.Equal("Monitor-mode off", f.sbrMeldung.Text)
+            Warte(Function() False, 2)
+            Assert.Equal("  Count 2", CStr(f.txtLCD.Items(3)).TrimEnd)
+        End Using
+    End Sub
+End Class
