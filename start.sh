@@ -1,14 +1,14 @@
 #!/usr/bin/env bash
 # Builds the tool and starts it from its output folder (under Xvfb when there is no display),
-# linked to the device stand-in: socat makes a pseudo-terminal pair (the null-modem cable), the
-# stand-in answers on one end, and the tool opens the other with the cable's modem-line library
-# preloaded. The stand-in's EEPROM file and log stay in stubs/bin.
+# after setup.sh (packages, printer stand-in), linked to the device stand-in: socat makes a
+# pseudo-terminal pair (the null-modem cable), the stand-in answers on one end, and the tool opens
+# the other with the cable's modem-line library preloaded. The stand-in's EEPROM file and log
+# stay in stubs/bin.
 set -euo pipefail
 cd "$(dirname "$0")"
+source ./setup.sh
 dotnet build ServTool09.slnx -v q -nologo
 run=$PWD/stubs/bin
-mkdir -p "$run"
-gcc -shared -fPIC -O2 -o "$run/libnullmodem.so" stubs/nullmodem.c -ldl
 export LD_PRELOAD=$run/libnullmodem.so
 [ -f "$run/eeprom.txt" ] || cp stubs/Geraet/eeprom.txt "$run/eeprom.txt"
 rm -f "$run/ttyTool" "$run/ttyGeraet"
@@ -21,14 +21,16 @@ device=$!
 # The tool opens the port saved in its settings; where none is saved, or the saved one is gone,
 # that is the cable's end.
 settings="$HOME/.mono/registry/CurrentUser/software/vb and vba program settings/servtool/startup"
-saved=$(sed -n 's|.*<value name="Portname" type="string">\(.*\)</value>.*|\1|p' "$settings/values.xml" 2>/dev/null || true)
+xml="$settings/values.xml"
+values=$( { tr '\n' ' ' < "$xml" | sed 's|<value |\n<value |g; s|</values>.*||' | grep '^<value '; } 2>/dev/null || true)
+saved=$(echo "$values" | sed -n 's|^<value name="Portname" *type="string">\(.*\)</value>.*|\1|p')
 if [ -z "$saved" ] || [ ! -e "$saved" ]; then
   mkdir -p "$settings"
   { echo '<values>'
-    grep -v -e '<values>' -e '</values>' -e 'name="Portname"' "$settings/values.xml" 2>/dev/null || true
-    echo "  <value name=\"Portname\" type=\"string\">$run/ttyTool</value>"
-    echo '</values>'; } > "$settings/values.new"
-  mv "$settings/values.new" "$settings/values.xml"
+    echo "$values" | grep -v -e 'name="Portname"' -e '^$' || true
+    echo "<value name=\"Portname\" type=\"string\">$run/ttyTool</value>"
+    echo '</values>'; } > "$xml.new"
+  mv "$xml.new" "$xml"
 fi
 cd src/bin/Debug/net48
 if [ -n "${DISPLAY:-}" ]; then

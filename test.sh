@@ -1,21 +1,12 @@
 #!/usr/bin/env bash
-# Builds the tool and runs all tests on a clean checkout. Installs the Debian packages they need
-# when missing, and runs the tests under Xvfb when there is no display.
+# Builds the tool and runs all tests on a clean checkout. Installs what they need when missing
+# (setup.sh), and runs the tests under Xvfb when there is no display.
 set -euo pipefail
 cd "$(dirname "$0")"
-need=
-for p in mono-complete xvfb xauth socat gcc; do
-  dpkg -s "$p" >/dev/null 2>&1 || need="$need $p"
-done
-if [ -n "$need" ]; then
-  apt-get update -qq
-  DEBIAN_FRONTEND=noninteractive apt-get install -y -qq $need
-fi
+source ./setup.sh
 dotnet build ServTool09.slnx
 # The serial tests link the tool and the device stand-in through socat pseudo-terminal pairs,
 # with the cable's modem-line library preloaded (see stubs/nullmodem.c).
-mkdir -p stubs/bin
-gcc -shared -fPIC -O2 -o stubs/bin/libnullmodem.so stubs/nullmodem.c -ldl
 export LD_PRELOAD=$PWD/stubs/bin/libnullmodem.so
 # The tests keep the tool's saved settings (Mono's registry folder) in a home of their own.
 export DOTNET_CLI_HOME="$HOME" NUGET_PACKAGES="${NUGET_PACKAGES:-$HOME/.nuget/packages}"

@@ -1,5 +1,5 @@
 Module Coding
-    Public Sub KommazuPunkt(ByVal z As String, ByVal Zahl As System.Single)
+    Public Sub KommazuPunkt(ByVal z As String, ByRef Zahl As System.Single)
         Dim Pos As String
         Zahl = 0
         Pos = InStr(z, ",")

@@ -637,7 +637,7 @@ Public Class frmStart
             tSumme = tSumme & tValue
             Print(FNo, tValue & vbCrLf)
         Next
-        Versions2 = "#506=" & Strings.Format(lblTypzahl.Text, "0")
+        Versions2 = "#506=" & Strings.Format(Val(lblTypzahl.Text), "0")
         tSumme = tSumme & Versions2
         Versions1 = lblSoft.Text
         J = InStr(Versions1, ".")
@@ -859,6 +859,7 @@ Public Class frmStart
         iAns = MsgBox("Data changed. Save ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, My.Application.Info.Title)
         ' 6 is the Yes result.
         If iAns = 6 Then
+            btnParamdateiSpeichern.PerformClick()
         End If
         mDataChgd = False
     End Sub
@@ -1428,6 +1429,10 @@ Public Class frmStart
             MsgBox("Error Open: " & ex.Message, MsgBoxStyle.OkOnly)
             picOpen.BackColor = Color.Red
         End Try
+    End Sub
+
+    Private Sub dgvParameter_CellEndEdit(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgvParameter.CellEndEdit
+        mDataChgd = True
     End Sub
 
     Private Sub tabParam_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles tabParam.Enter

@@ -25,8 +25,12 @@ Friend Module Werkzeug
         End Using
     End Function
 
-    Public Function Laden(f As frmStart, Datei As String, ParamArray Antworten() As String) As String
-        Return Klicke(f.btnParamdateiLesen, {"Yes", Datei}.Concat(Antworten).ToArray)
+    ''' <summary>Load Params from PC with Datei; returns the texts of the dialogs that follow.</summary>
+    Public Function Laden(f As frmStart, Datei As String, ParamArray Antworten() As String) As String()
+        Using d As New Dialoge({"Yes", Datei}.Concat(Antworten).ToArray)
+            f.btnParamdateiLesen.PerformClick()
+            Return d.Texte.Skip(2).ToArray
+        End Using
     End Function
 
     ''' <summary>Lets the form's timers and dialogs run while a condition is awaited.</summary>
