@@ -32,9 +32,12 @@ if [ -z "$saved" ] || [ ! -e "$saved" ]; then
     echo '</values>'; } > "$xml.new"
   mv "$xml.new" "$xml"
 fi
+# Mono names another process after its runtime binary: a copy of the runtime under the
+# program's name lets a second start see this one as ServTool09 ("Is already running").
+cmp -s "$(readlink -f "$(command -v mono)")" "$run/ServTool09" || cp "$(readlink -f "$(command -v mono)")" "$run/ServTool09"
 cd src/bin/Debug/net48
 if [ -n "${DISPLAY:-}" ]; then
-  mono ServTool09.exe
+  "$run/ServTool09" ServTool09.exe
 else
-  xvfb-run -a -s "-screen 0 1280x1024x24" mono ServTool09.exe
+  xvfb-run -a -s "-screen 0 1280x1024x24" "$run/ServTool09" ServTool09.exe
 fi
