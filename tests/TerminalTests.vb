@@ -1,5 +1,4 @@
 Public Class TerminalTests
-    Private Const Esc As String = ChrW(27)
 
     Private Shared Sub ZeigeTerminal(f As frmStart)
         f.TabControl1.SelectedTab = f.tabTerminal
