@@ -3,6 +3,7 @@ Public Class StartTests
     <Fact>
     Public Sub StartLaedtHauptfensterWieMyApplication()
         SaveSetting("ServTool", "Startup", "Portname", TestPort)
+        SaveSetting("ServTool", "Startup", "Baudrate", "19200")
         Dim Titel = "", Zeilen = 0, Kopf = "", Lcd As String() = Nothing, Status = ""
         Using d As New Dialoge, t As New Timer With {.Interval = 300}
             AddHandler t.Tick, Sub()
