@@ -72,7 +72,7 @@ Public Class DateiTests
             f.btnOK.PerformClick()
             Assert.Equal(5000, f.pnlFirmware.Left)
             f.btnFirmware.PerformClick()
-            GetType(Form).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, {New KeyPressEventArgs("x"c)})
+            Tippe(f, "x")
             Assert.Equal(5000, f.pnlFirmware.Left)
         End Using
     End Sub

@@ -61,8 +61,7 @@ Public Class RegelTests
     Public Sub TerminalVerstehtDieSteuercodes()
         Using k As New Kabel(False), f = Starte(k.Port), p As New IO.Ports.SerialPort(k.Geraet)
             p.Open()
-            f.TabControl1.SelectedTab = f.tabTerminal
-            f.txtLCD.Focus()
+            ZeigeTerminal(f)
             Dim Zeile = Function(z As Integer) CStr(f.txtLCD.Items(z))
             Dim Sende = Sub(Text As String, Bis As Func(Of Boolean))
                             p.Write(Text)

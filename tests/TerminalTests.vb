@@ -1,21 +1,11 @@
 Public Class TerminalTests
 
-    Private Shared Sub ZeigeTerminal(f As frmStart)
-        f.TabControl1.SelectedTab = f.tabTerminal
-        f.txtLCD.Focus()
-        Application.DoEvents()
-    End Sub
-
     <Fact>
     Public Sub TerminalZeigtEchoUndLoescht()
         Using k As New Kabel, f = Starte(k.Port)
             ZeigeTerminal(f)
             Assert.True(f.timRec.Enabled)
-            ' Keys typed in any control reach the form first (KeyPreview).
-            Dim Taste = GetType(Form).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
-            For Each c In "hallo"
-                Taste.Invoke(f, {New KeyPressEventArgs(c)})
-            Next
+            Tippe(f, "hallo")
             Warte(Function() CStr(f.txtLCD.Items(0)).StartsWith("hallo"))
             Assert.Equal("hallo".PadRight(80), f.txtLCD.Items(0))
             f.cmdTextClear.PerformClick()

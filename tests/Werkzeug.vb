@@ -33,6 +33,20 @@ Friend Module Werkzeug
         End Using
     End Function
 
+    ''' <summary>Types Text: keys typed in any control reach the form first (KeyPreview).</summary>
+    Public Sub Tippe(f As frmStart, Text As String)
+        Dim Taste = GetType(Form).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        For Each c In Text
+            Taste.Invoke(f, {New KeyPressEventArgs(c)})
+        Next
+    End Sub
+
+    Public Sub ZeigeTerminal(f As frmStart)
+        f.TabControl1.SelectedTab = f.tabTerminal
+        f.txtLCD.Focus()
+        Application.DoEvents()
+    End Sub
+
     ''' <summary>Lets the form's timers and dialogs run while a condition is awaited.</summary>
     Public Sub Warte(Bis As Func(Of Boolean), Optional Sekunden As Integer = 10)
         Dim Ende = Now.AddSeconds(Sekunden)
