@@ -92,9 +92,9 @@ Module Coding
         HexDumpFilter = Templ
     End Function
     Function DezAusHexWert(ByVal Zahl As String) As Long
-        ' Negative input is shifted by 65535, so "-1" gives 65534.
+        ' Negative 16-bit input is shifted by 65536, so "-1" gives 65535.
         If Val(Zahl) < 0 Then
-            DezAusHexWert = 65535 + Val(Zahl)
+            DezAusHexWert = 65536 + Val(Zahl)
         Else
             DezAusHexWert = Val(Zahl)
         End If

@@ -11,7 +11,7 @@ Public Class CodingTests
             Assert.Equal("", HexDumpFilter("414"))
             Assert.Equal("Number of characters is odd. Please improve.", d.Alle)
         End Using
-        Assert.Equal(65534, DezAusHexWert("-1"))
+        Assert.Equal(65535, DezAusHexWert("-1"))
         Assert.Equal(300, DezAusHexWert("300"))
         Dim Zahl As Single
         KommazuPunkt("1,5", Zahl)
