@@ -924,7 +924,7 @@ Partial Class frmStart
         'cboComPort
         '
         Me.cboComPort.FormattingEnabled = True
-        Me.cboComPort.Items.AddRange(New Object() {"Comm1", "COM2", "COM3", "COM4"})
+        Me.cboComPort.Items.AddRange(New Object() {"COM1", "COM2", "COM3", "COM4"})
         Me.cboComPort.Location = New System.Drawing.Point(10, 21)
         Me.cboComPort.Name = "cboComPort"
         Me.cboComPort.Size = New System.Drawing.Size(65, 21)
