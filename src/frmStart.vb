@@ -966,7 +966,7 @@ Public Class frmStart
             MsgBox(Meldung, MsgBoxStyle.Exclamation)
         End If
         Puffer = Strings.Right(Sammel, 12)
-        v1 = Val(Mid(Puffer, 1, 2))
+        v1 = Val("&H" & Mid(Puffer, 1, 2))
         v3 = Val("&H" & Mid(Puffer, 3, 2))
         v2 = Val("&H" & Mid(Puffer, 5, 2))
         ' Firmware is two hex bytes, high at 5-6 and low at 7-8. Example: "01" and "2C" give 1 *
@@ -981,6 +981,7 @@ Public Class frmStart
             Meldung = Meldung & "Data transfer will be terminated" & vbCrLf & vbCrLf
             Meldung = Meldung & "Before reading CPU please load equivalent parameter file from PC"
             MsgBox(Meldung, MsgBoxStyle.Exclamation)
+            Exit Sub
         End If
         ' Example: v3 = &H7B = 123 gives "123", then "12.3".
         FirmwareVersion = Strings.Format(v3, "000")
@@ -992,7 +993,7 @@ Public Class frmStart
         ParaInTab(Sammel)
         ' Example: 300 gives "00300" and the label " 003.00".
         Puffer = Strings.Format((v2 * 256 + Vers1), "00000")
-        lblFirm.Text = " " & Strings.Left(Puffer, 3) & "." & Strings.Format(Strings.Right(Puffer, 2), "00")
+        lblFirm.Text = " " & Strings.Left(Puffer, 3) & "." & Strings.Format(Val(Strings.Right(Puffer, 2)), "00")
         lblCheck.Text = " " & Vers2
         pnlFirmware.Left = 195
         btnOK.Focus()

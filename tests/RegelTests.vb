@@ -107,6 +107,23 @@ Public Class RegelTests
             Assert.Equal(" 42", f.lblCheck.Text)
             Assert.Equal("300", f.dgvParameter.Rows(0).Cells(3).Value)
             Assert.Equal("44", f.dgvParameter.Rows(1).Cells(3).Value)
+
+            f.lblTypzahl.Text = "99"
+            f.lblFirm.Text = " 003.01"
+            Bild = f.DoSend()
+            Using d As New Dialoge
+                f.ZerlegSatz(Bild)
+                Assert.Equal("", d.Alle)
+            End Using
+            Assert.Equal(" 003.01", f.lblFirm.Text)
+
+            f.lblTypzahl.Text = "1"
+            f.dgvParameter.Rows(0).Cells(3).Value = "7"
+            Using d As New Dialoge
+                f.ZerlegSatz(Bild)
+                Assert.StartsWith("Different types! ", d.Alle)
+            End Using
+            Assert.Equal("7", f.dgvParameter.Rows(0).Cells(3).Value)
         End Using
     End Sub
 End Class
