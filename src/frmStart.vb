@@ -410,7 +410,7 @@ Public Class frmStart
         Dim Beg As String = "W"
 
         If Comm1.IsOpen = False Then
-            Comm1.Open()
+            OpenComPort()
         End If
         If Comm1.IsOpen = False Then
             MsgBox("NO CONNECTION !", MsgBoxStyle.Critical)
@@ -469,7 +469,7 @@ Public Class frmStart
         Dim Beg As String = "P"
 
         If Comm1.IsOpen = False Then
-            Comm1.Open()
+            OpenComPort()
         End If
         If Comm1.IsOpen = False Then
             MsgBox("NO CONNECTION !", MsgBoxStyle.Critical)
@@ -1363,17 +1363,17 @@ Public Class frmStart
         Dim Command As String
 
         If cmdDiagnose.Text = "Monitor Start" Then
-            cmdDiagnose.Text = "Monitor Stop"
             ticks = 0
             Command = "I"
-            Timer1.Enabled = False
             If Comm1.IsOpen = False Then
-                Comm1.Open()
+                OpenComPort()
             End If
             If Comm1.IsOpen = False Then
                 MsgBox("NO CONNECTION !", MsgBoxStyle.Critical)
                 Exit Sub
             End If
+            cmdDiagnose.Text = "Monitor Stop"
+            Timer1.Enabled = False
             StatusRefresh()
             Try
                 Timer1.Enabled = False

@@ -31,4 +31,18 @@ Public Class PortTests
             End Using
         End Using
     End Sub
+
+    <Fact>
+    Public Sub OhneVerbindungMeldenSchreibenSpeichernUndMonitor()
+        Using f = Starte()
+            Assert.EndsWith("NO CONNECTION !", Klicke(f.btnParamWrite))
+            Assert.EndsWith("NO CONNECTION !", Klicke(f.btnProg))
+            Using New Dialoge
+                ZeigeTerminal(f)
+            End Using
+            Assert.EndsWith("NO CONNECTION !", Klicke(f.cmdDiagnose))
+            Assert.Equal("Monitor Start", f.cmdDiagnose.Text)
+            Assert.True(f.Timer1.Enabled)
+        End Using
+    End Sub
 End Class
