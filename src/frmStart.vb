@@ -529,7 +529,6 @@ Public Class frmStart
             ofdParamFile.Filter = "Parameter Files (*.hpp)|*.hpp"
             ofdParamFile.FileName = "*.hpp"
             If ofdParamFile.ShowDialog = Windows.Forms.DialogResult.OK Then
-                lblDateiname.Text = ofdParamFile.FileName
                 ParamFileLoad(ofdParamFile.FileName)
             End If
         End If
@@ -716,10 +715,33 @@ Public Class frmStart
                 Exit Sub
             End If
 
+            tSumme = ""
+            '######### zur Ckecksumme#
+            For jParam = 1 To lParam - 2
+                tSumme = tSumme & tVersion(jParam)
+            Next
+            ChecksumDatei = tVersion(lParam - 1)
+            ChecksumErrechnet = DoChecksum(tSumme)
+
+            ' Checked before anything is shown, so answering No leaves grid, labels and file name
+            ' as they were.
+            If ChecksumDatei <> ChecksumErrechnet Then
+                Dim Quest As String
+                Dim Rest As String
+                Quest = "Checksum failure in file " & vbCrLf
+                Quest = Quest & DateiName & vbCrLf
+                Quest = Quest & "! Proceed loading?"
+                Rest = MsgBox(Quest, MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
+                If Rest = vbNo Then
+                    Exit Sub
+                End If
+            End If
+            lblDateiname.Text = DateiName
+            mDateiAkt = lblDateiname.Text
+
             ' Rows = lines minus header, five version lines and checksum line. A file with fewer
             ' than 7 lines gives a negative row count, which throws.
             BuildGridParameter(lParam - 7)
-            tSumme = ""
             '######### Daten kopieren
             For iParam = 1 To lParam - 1
                 If Strings.Left(tVersion(iParam), 1) = "#" Then
@@ -750,10 +772,6 @@ Public Class frmStart
                     End If
                 End If
             Next
-            '######### zur Ckecksumme#
-            For jParam = 1 To iParam - 2
-                tSumme = tSumme & tVersion(jParam)
-            Next
             '#######################
             If OK = False Then
                 Rumpf = "The data in that opened file are not completely correct. " & vbCrLf
@@ -761,25 +779,10 @@ Public Class frmStart
                 MsgBox(Rumpf, MsgBoxStyle.Exclamation)
             End If
 
-            ChecksumDatei = tVersion(iParam - 1)
-            ChecksumErrechnet = DoChecksum(tSumme)
-            mDateiAkt = lblDateiname.Text
-
-            ' The grid is already filled here; answering No only skips showing the firmware panel.
-            If ChecksumDatei <> ChecksumErrechnet Then
-                Dim Quest As String
-                Dim Rest As String
-                Quest = "Checksum failure in file " & vbCrLf
-                Quest = Quest & mDateiAkt & vbCrLf
-                Quest = Quest & "! Proceed loading?"
-                Rest = MsgBox(Quest, MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
-                If Rest = vbNo Then
-                    Exit Sub
-                End If
-            End If
             pnlFirmware.Left = 195
             btnOK.Focus()
         Catch ex As Exception
+            FileClose(FNo)
             MsgBox("Error reading file." & ex.Message)
         End Try
     End Sub

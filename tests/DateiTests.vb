@@ -35,13 +35,21 @@ Public Class DateiTests
     Public Sub LadenMeldetGrenzenUndPruefsumme()
         Dim Datei = IO.Path.GetTempFileName & ".hpp"
         IO.File.WriteAllText(Datei, IO.File.ReadAllText(Kabel.Beispiel).Replace("Flow rate;0;255;120;1", "Flow rate;0;255;400;1"))
+        Dim Frage = "Checksum failure in file " & vbCrLf & Datei & vbCrLf & "! Proceed loading?"
         Using f = Starte()
-            Dim Texte = Laden(f, Datei, "OK", "OK", "No")
-            Assert.Equal("Parameter Flow rate is out of limits", Texte(0))
-            Assert.StartsWith("The data in that opened file are not completely correct.", Texte(1))
-            Assert.Equal("Checksum failure in file " & vbCrLf & Datei & vbCrLf & "! Proceed loading?", Texte(2))
-            Assert.Equal("400", f.dgvParameter.Rows(1).Cells(3).Value)
+            Laden(f, Kabel.Beispiel)
+            f.btnOK.PerformClick()
+            Assert.Equal({Frage}, Laden(f, Datei, "No"))
+            Assert.Equal("120", f.dgvParameter.Rows(1).Cells(3).Value)
+            Assert.Equal(Kabel.Beispiel, f.lblDateiname.Text)
             Assert.Equal(5000, f.pnlFirmware.Left)
+
+            Dim Texte = Laden(f, Datei, "Yes", "OK", "OK")
+            Assert.Equal(Frage, Texte(0))
+            Assert.Equal("Parameter Flow rate is out of limits", Texte(1))
+            Assert.StartsWith("The data in that opened file are not completely correct.", Texte(2))
+            Assert.Equal("400", f.dgvParameter.Rows(1).Cells(3).Value)
+            Assert.Equal(Datei, f.lblDateiname.Text)
         End Using
     End Sub
 
