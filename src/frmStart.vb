@@ -1149,8 +1149,8 @@ Public Class frmStart
             Case 10     '    LF
                 mZPos = mZPos + 1
                 ' LF rolls at row 24 and leaves the cursor at 23, so row 24 (LINECOUNT) is reached
-                ' only through ESC Y.
-                If mZPos = 24 Then LcdRoll()
+                ' only through ESC Y; an LF there rolls and stays on row 24.
+                If mZPos >= 24 Then LcdRoll()
             Case 12     '    clear Screen
                 LcdClear()
                 mOutstr = ""
@@ -1191,6 +1191,7 @@ Public Class frmStart
         If ch = 32 Then
             mBSString = mBSString & Chr(ch)
             If Len(mBSString) > 2 Then
+                mLcdString(mZPos) = txtLCD.Items(mZPos)
                 If mSPos = 0 Then mSPos = 1
                 Mid(mLcdString(mZPos), mSPos + 1, 1) = " "
                 If Len(mLcdString(mZPos)) <> 0 Then

@@ -78,6 +78,14 @@ Public Class RegelTests
             Assert.Equal("A"c, Zeile(0)(0))
             Assert.Equal(Space(77), Zeile(0).Substring(3))
 
+            Using d As New Dialoge
+                Sende("HELLO" & vbCr & ChrW(12) & Esc & "Y" & ChrW(32) & ChrW(32 + 5) & ChrW(8) & "   " &
+                      Esc & "Y" & ChrW(32 + 7) & ChrW(32 + 5) & ChrW(8) & "   " & Esc & "Y" & ChrW(33) & ChrW(32) & "Z" & vbCr,
+                      Function() Zeile(1).StartsWith("Z"))
+                Assert.Equal("", d.Alle)
+            End Using
+            Assert.Equal(Space(80), Zeile(0))
+            Assert.Equal(Space(80), Zeile(7))
             Sende(Esc & "H", Function() Zeile(0).Trim = "")
             Sende(Esc & "Y" & ChrW(32 + 23) & ChrW(32) & "X", Function() Zeile(23).StartsWith("X"))
             Sende(vbLf & "Y", Function() Zeile(23).Trim = "Y")
