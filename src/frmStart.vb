@@ -1400,15 +1400,17 @@ Public Class frmStart
             Cursor.Current = Cursors.Default
             Timer1.Enabled = True
         Else
-            ' Leaving monitor mode: five ESC, a 50 ms pause, then NAK.
-            Comm1.Write(Chr(27))
-            Comm1.Write(Chr(27))
-            Comm1.Write(Chr(27))
-            Comm1.Write(Chr(27))
-            Comm1.Write(Chr(27))
-            System.Threading.Thread.Sleep(50)
-            Comm1.Write(Chr(21))
-            txtSerial.Text = txtSerial.Text & "<esc><esc><esc><esc><esc><NAK>"
+            ' Leaving monitor mode: five ESC, a 50 ms pause, then NAK, where the port is still open.
+            If Comm1.IsOpen Then
+                Comm1.Write(Chr(27))
+                Comm1.Write(Chr(27))
+                Comm1.Write(Chr(27))
+                Comm1.Write(Chr(27))
+                Comm1.Write(Chr(27))
+                System.Threading.Thread.Sleep(50)
+                Comm1.Write(Chr(21))
+                txtSerial.Text = txtSerial.Text & "<esc><esc><esc><esc><esc><NAK>"
+            End If
             cmdDiagnose.Text = "Monitor Start"
             sbrMeldung.Text = "Monitor-mode off"
             sbrMeldung.BackColor = Color.LightGray

@@ -26,6 +26,11 @@ Public Class TerminalTests
             Assert.Equal("Monitor-mode off", f.sbrMeldung.Text)
             Warte(Function() False, 2)
             Assert.Equal("  Count 2", CStr(f.txtLCD.Items(3)).TrimEnd)
+
+            f.cmdDiagnose.PerformClick()
+            f.btnComClose.PerformClick()
+            f.cmdDiagnose.PerformClick()
+            Assert.Equal("Monitor Start", f.cmdDiagnose.Text)
         End Using
     End Sub
 End Class
