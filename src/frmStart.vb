@@ -723,7 +723,7 @@ Public Class frmStart
             ChecksumDatei = tVersion(lParam - 1)
             ChecksumErrechnet = DoChecksum(tSumme)
 
-            ' Checked before anything is shown, so answering No leaves grid, labels and file name
+            ' Checked before the grid is filled, so answering No leaves grid, labels and file name
             ' as they were.
             If ChecksumDatei <> ChecksumErrechnet Then
                 Dim Quest As String
