@@ -181,9 +181,9 @@ Public Class frmStart
             Case Keys.F1
                 strvt100 = ""
             Case Keys.F2
-                strvt100 = Chr(6)
+                strvt100 = Ack
             Case Keys.F3
-                strvt100 = Chr(21)
+                strvt100 = Nak
             Case Keys.F4
                 strvt100 = ". "
         End Select
@@ -312,15 +312,15 @@ Public Class frmStart
             Puff = Comm1.ReadExisting
             txtSerial.Text = txtSerial.Text & Puff
             LogFileWrite("LESEN: " & Puff & vbCrLf)
-            Comm1.Write(Chr(6))
+            Comm1.Write(Ack)
             txtSerial.Text = txtSerial.Text & "<ACK>"
             System.Threading.Thread.Sleep(100)
             ' ReadTo blocks until an ACK arrives or the 2000 ms ReadTimeout of Comm1 expires. A
             ' timeout throws and lands in the Catch below. The ACK itself is consumed and not
             ' returned.
-            Puff = Comm1.ReadTo(Chr(6))
+            Puff = Comm1.ReadTo(Ack)
             txtSerial.Text = txtSerial.Text & Puff
-            If Puff = Chr(6) Then
+            If Puff = Ack Then
                 Puff = "<ACK>"
             End If
             LogFileWrite("LESEN: " & Puff & vbCrLf)
@@ -360,13 +360,13 @@ Public Class frmStart
                 ' the next block's bytes fails the length check, and the block is answered with
                 ' NAK.
                 If Checks = Strings.Right(Puff, 2) And Len(Puff) = 68 Then
-                    Comm1.Write(Chr(6))
+                    Comm1.Write(Ack)
                     LogFileWrite("SCHREIBEN: ACK" & vbCrLf)
                     Fehler = False
                     SchreibVersuch = 0
                     Satz = Satz & Puff3
                 Else
-                    Comm1.Write(Chr(21))
+                    Comm1.Write(Nak)
                     LogFileWrite("SCHREIBEN: NAK" & vbCrLf)
                     Fehler = True
                     SchreibVersuch = SchreibVersuch + 1
@@ -436,9 +436,9 @@ Public Class frmStart
             Puffer = Puffer & If(Comm1.BytesToRead > 0, Comm1.ReadExisting, "")
             txtSerial.Text = txtSerial.Text & Puffer
 
-            Comm1.Write(Chr(6))
+            Comm1.Write(Ack)
             System.Threading.Thread.Sleep(100)
-            Puffer = Comm1.ReadTo(Chr(6)) ' waiting for answer
+            Puffer = Comm1.ReadTo(Ack) ' waiting for answer
             Puffer = Puffer & If(Comm1.BytesToRead > 0, Comm1.ReadExisting, "")
             txtSerial.Text = txtSerial.Text & "<ACK>"
             Comm1.DiscardInBuffer()
@@ -494,9 +494,9 @@ Public Class frmStart
             txtSerial.Text = txtSerial.Text & Puffer
             Me.Refresh()
             Comm1.DiscardInBuffer()
-            Comm1.Write(Chr(6))
+            Comm1.Write(Ack)
             System.Threading.Thread.Sleep(100)
-            Puffer = Comm1.ReadTo(Chr(6))
+            Puffer = Comm1.ReadTo(Ack)
             txtSerial.Text = txtSerial.Text & "<ACK>"
             Me.Refresh()
             sbrMeldung.Text = "storing ..."
@@ -504,9 +504,9 @@ Public Class frmStart
             ' The UI thread is blocked for these 5 s while the status shows "storing ..."; the
             ' second ACK is sent only afterwards.
             System.Threading.Thread.Sleep(5000)
-            Comm1.Write(Chr(6))
+            Comm1.Write(Ack)
             System.Threading.Thread.Sleep(50)
-            Puffer = Comm1.ReadTo(Chr(6))
+            Puffer = Comm1.ReadTo(Ack)
             txtSerial.Text = txtSerial.Text & "<ACK>"
             Me.Refresh()
             MsgBox("EEPROM-STORING SUCCESFUL", MsgBoxStyle.Information)
@@ -860,8 +860,7 @@ Public Class frmStart
         Dim iAns As Integer
 
         iAns = MsgBox("Data changed. Save ?", MsgBoxStyle.YesNo + MsgBoxStyle.Critical + MsgBoxStyle.Question, My.Application.Info.Title)
-        ' 6 is the Yes result.
-        If iAns = 6 Then
+        If iAns = MsgBoxResult.Yes Then
             btnParamdateiSpeichern.PerformClick()
         End If
         mDataChgd = False
@@ -1150,7 +1149,7 @@ Public Class frmStart
                 mZPos = mZPos + 1
                 ' LF rolls at row 24 and leaves the cursor at 23, so row 24 (LINECOUNT) is reached
                 ' only through ESC Y; an LF there rolls and stays on row 24.
-                If mZPos >= 24 Then LcdRoll()
+                If mZPos >= LINECOUNT Then LcdRoll()
             Case 12     '    clear Screen
                 LcdClear()
                 mOutstr = ""
@@ -1388,7 +1387,7 @@ Public Class frmStart
                 System.Threading.Thread.Sleep(100)
                 Puffer = Comm1.ReadTo("I")   ' waiting for answer
                 txtSerial.Text = txtSerial.Text & Puffer
-                Comm1.Write(Chr(6))
+                Comm1.Write(Ack)
                 System.Threading.Thread.Sleep(100)
                 sbrMeldung.Text = "Monitor-mode on  "
                 sbrMeldung.BackColor = Color.Coral
@@ -1408,7 +1407,7 @@ Public Class frmStart
                 Comm1.Write(Chr(27))
                 Comm1.Write(Chr(27))
                 System.Threading.Thread.Sleep(50)
-                Comm1.Write(Chr(21))
+                Comm1.Write(Nak)
                 txtSerial.Text = txtSerial.Text & "<esc><esc><esc><esc><esc><NAK>"
             End If
             cmdDiagnose.Text = "Monitor Start"
