@@ -123,22 +123,22 @@ Module Coding
     End Function
     Function Dualwert(ByVal dez As String) As String
         Dim Zahl As Integer
-        Dim Ergebnis As Integer
+        Dim Stelle As Integer
         Dim binaer As String
 
         Zahl = Val(dez)
         binaer = ""
         ' Eight bits, most significant first, with a space after the high nibble: "5" gives "0000
         ' 0101". Only 0 to 255 is represented.
-        For Ergebnis = 7 To 0 Step -1
-            If Zahl - 2 ^ Ergebnis < 0 Then
+        For Stelle = 7 To 0 Step -1
+            If Zahl - 2 ^ Stelle < 0 Then
                 binaer = binaer & "0"
             Else
                 binaer = binaer & "1"
-                Zahl = Zahl - (2 ^ Ergebnis)
+                Zahl = Zahl - (2 ^ Stelle)
             End If
-            If Ergebnis = 4 Then binaer = binaer & " "
-        Next Ergebnis
+            If Stelle = 4 Then binaer = binaer & " "
+        Next Stelle
         Dualwert = binaer
     End Function
     Function Filter(ByVal Text) As String

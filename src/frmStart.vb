@@ -200,10 +200,10 @@ Public Class frmStart
     End Sub
 
     Sub StatusRefresh()
-        Dim I As String
-        Dim J As String
-        Dim K As String
-        Dim L As String
+        Dim Baud As String
+        Dim Datenbits As String
+        Dim Zustand As String
+        Dim Protokoll As String
 
         mComStatus = Comm1.PortName & ", " & Comm1.BaudRate
         Dim bild As System.Drawing.Image
@@ -214,19 +214,19 @@ Public Class frmStart
         End If
         sbrCom.Image = bild
         Me.Refresh()
-        Dim p As String
-        Dim as1 As String = Comm1.PortName
-        J = Comm1.DataBits
-        I = Comm1.BaudRate
+        Dim Paritaet As String
+        Dim Port As String = Comm1.PortName
+        Datenbits = Comm1.DataBits
+        Baud = Comm1.BaudRate
         ' Parity and handshake are shown from the combo text, not read from Comm1.
-        p = cboParity.Text
-        Dim as2 As String = Comm1.StopBits
-        L = cboHandshake.Text
-        K = " active "
+        Paritaet = cboParity.Text
+        Dim Stoppbits As String = Comm1.StopBits
+        Protokoll = cboHandshake.Text
+        Zustand = " active "
         If Comm1.IsOpen = False Then
-            K = " not active "
+            Zustand = " not active "
         End If
-        sbrCom.Text = as1 & ", " & I & ", " & J & ", " & p & ", " & as2 & ", " & L & ", " & K
+        sbrCom.Text = Port & ", " & Baud & ", " & Datenbits & ", " & Paritaet & ", " & Stoppbits & ", " & Protokoll & ", " & Zustand
     End Sub
 
     Private Sub BuildGridParameter(Reihen As Integer)
@@ -692,7 +692,7 @@ Public Class frmStart
         Dim tVal As String
         Dim tBytes As String
         ' Holds at most 201 lines; a longer file throws and ends in "Error reading file."
-        Dim tVersion(200)
+        Dim tZeile(200)
         Dim Rumpf As String
         Dim ChecksumDatei As String
         Dim ChecksumErrechnet As String
@@ -705,7 +705,7 @@ Public Class frmStart
             FileOpen(FNo, DateiName, OpenMode.Input)
             Do Until EOF(FNo)
                 Line = LineInput(FNo)
-                tVersion(lParam) = Line
+                tZeile(lParam) = Line
                 tAlles = tAlles & Line & vbCrLf
                 lParam = lParam + 1
             Loop
@@ -718,21 +718,21 @@ Public Class frmStart
             tSumme = ""
             '######### zur Ckecksumme#
             For jParam = 1 To lParam - 2
-                tSumme = tSumme & tVersion(jParam)
+                tSumme = tSumme & tZeile(jParam)
             Next
-            ChecksumDatei = tVersion(lParam - 1)
+            ChecksumDatei = tZeile(lParam - 1)
             ChecksumErrechnet = DoChecksum(tSumme)
 
             ' Checked before the grid is filled, so answering No leaves grid, labels and file name
             ' as they were.
             If ChecksumDatei <> ChecksumErrechnet Then
                 Dim Quest As String
-                Dim Rest As String
+                Dim Antwort As String
                 Quest = "Checksum failure in file " & vbCrLf
                 Quest = Quest & DateiName & vbCrLf
                 Quest = Quest & "! Proceed loading?"
-                Rest = MsgBox(Quest, MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
-                If Rest = vbNo Then
+                Antwort = MsgBox(Quest, MsgBoxStyle.YesNo + MsgBoxStyle.Critical)
+                If Antwort = vbNo Then
                     Exit Sub
                 End If
             End If
@@ -744,13 +744,13 @@ Public Class frmStart
             BuildGridParameter(lParam - 7)
             '######### Daten kopieren
             For iParam = 1 To lParam - 1
-                If Strings.Left(tVersion(iParam), 1) = "#" Then
-                    ShowVersion(tVersion(iParam))
+                If Strings.Left(tZeile(iParam), 1) = "#" Then
+                    ShowVersion(tZeile(iParam))
                 Else
-                    If InStr(tVersion(iParam), ";") > 0 Then
+                    If InStr(tZeile(iParam), ";") > 0 Then
                         ' Limit 5 keeps further semicolons inside the Bytes field. A line with
                         ' fewer than four semicolons throws on sArray(4).
-                        sArray = Split(tVersion(iParam), ";", 5)
+                        sArray = Split(tZeile(iParam), ";", 5)
                         tNam = sArray(0)
                         tMin = sArray(1)
                         tMax = sArray(2)
@@ -762,7 +762,7 @@ Public Class frmStart
                             OK = OKK
                         End If
 
-                        If Len(tVersion(iParam)) > 0 Then
+                        If Len(tZeile(iParam)) > 0 Then
                             dgvParameter.Rows(iParam - 1).Cells(0).Value = tNam
                             dgvParameter.Rows(iParam - 1).Cells(1).Value = tMin
                             dgvParameter.Rows(iParam - 1).Cells(2).Value = tMax
@@ -891,6 +891,7 @@ Public Class frmStart
         Dim Soft1 As String
         Dim Firm1 As String
         Dim Firm0 As String
+        Dim Check As String
         Dim K As Integer
         Dim Para As String
         Daten = ""
@@ -936,13 +937,13 @@ Public Class frmStart
         End If
         ' lblCheck is copied as text, not converted. ZerlegSatz stores it with a leading space,
         ' which Right(..., 2) drops again.
-        Firm2 = Strings.Right("00" & lblCheck.Text, 2)
+        Check = Strings.Right("00" & lblCheck.Text, 2)
         ' Trailer layout, 1-based: 1-2 type as hex, 3-4 parameter version, 5-8 firmware as 4 hex
         ' digits, 9-10 check text, 11-12 left "00". ZerlegSatz reads the same positions.
         Mid(Paramvers, 1, 2) = Strings.Right("00" & Hex(lblTypzahl.Text), 2)
         Mid(Paramvers, 3, 2) = Soft1
         Mid(Paramvers, 5, 4) = Firm0
-        Mid(Paramvers, 9, 2) = Firm2
+        Mid(Paramvers, 9, 2) = Check
         DoSend = Daten & Paramvers
     End Function
 
@@ -958,45 +959,45 @@ Public Class frmStart
         Dim Checksumme As Integer
         Dim Puffer As String
         Dim Meldung As String = "NR. OF PARAMETERS ERROR"
-        Dim v1, v2, v3 As Integer
-        Dim FirmwareVersion As String
-        Dim Vers1 As Integer
-        Dim Vers2 As String
+        Dim Typ, FHoch, Soft As Integer
+        Dim SoftVersion As String
+        Dim FNiedrig As Integer
+        Dim Check As String
 
         ' A wrong length only shows a message; the parse goes on.
         If Len(Sammel) <> 1024 Then
             MsgBox(Meldung, MsgBoxStyle.Exclamation)
         End If
         Puffer = Strings.Right(Sammel, 12)
-        v1 = Val("&H" & Mid(Puffer, 1, 2))
-        v3 = Val("&H" & Mid(Puffer, 3, 2))
-        v2 = Val("&H" & Mid(Puffer, 5, 2))
+        Typ = Val("&H" & Mid(Puffer, 1, 2))
+        Soft = Val("&H" & Mid(Puffer, 3, 2))
+        FHoch = Val("&H" & Mid(Puffer, 5, 2))
         ' Firmware is two hex bytes, high at 5-6 and low at 7-8. Example: "01" and "2C" give 1 *
         ' 256 + 44 = 300.
-        Vers1 = Val("&H" & Mid(Puffer, 7, 2))
-        Vers2 = Mid(Puffer, 9, 2)
+        FNiedrig = Val("&H" & Mid(Puffer, 7, 2))
+        Check = Mid(Puffer, 9, 2)
         pnlFirmware.Left = 195
         btnOK.Focus()
 
-        If lblTypzahl.Text <> Strings.Format(v1, "") Then
+        If lblTypzahl.Text <> Strings.Format(Typ, "") Then
             Meldung = "Different types! " & vbCrLf
             Meldung = Meldung & "Data transfer will be terminated" & vbCrLf & vbCrLf
             Meldung = Meldung & "Before reading CPU please load equivalent parameter file from PC"
             MsgBox(Meldung, MsgBoxStyle.Exclamation)
             Exit Sub
         End If
-        ' Example: v3 = &H7B = 123 gives "123", then "12.3".
-        FirmwareVersion = Strings.Format(v3, "000")
-        FirmwareVersion = Strings.Left(FirmwareVersion, 2) & "." & Strings.Right(FirmwareVersion, 1)
+        ' Example: Soft = &H7B = 123 gives "123", then "12.3".
+        SoftVersion = Strings.Format(Soft, "000")
+        SoftVersion = Strings.Left(SoftVersion, 2) & "." & Strings.Right(SoftVersion, 1)
         Puffer = Trim(lblSoft.Text)
-        If Puffer <> FirmwareVersion Then
-            VersionMelder(FirmwareVersion)
+        If Puffer <> SoftVersion Then
+            VersionMelder(SoftVersion)
         End If
         ParaInTab(Sammel)
         ' Example: 300 gives "00300" and the label " 003.00".
-        Puffer = Strings.Format((v2 * 256 + Vers1), "00000")
+        Puffer = Strings.Format((FHoch * 256 + FNiedrig), "00000")
         lblFirm.Text = " " & Strings.Left(Puffer, 3) & "." & Strings.Format(Val(Strings.Right(Puffer, 2)), "00")
-        lblCheck.Text = " " & Vers2
+        lblCheck.Text = " " & Check
         pnlFirmware.Left = 195
         btnOK.Focus()
     End Sub
@@ -1016,12 +1017,12 @@ Public Class frmStart
     ''' grid's Bytes column must match the device layout.
     ''' </summary>
     Public Sub ParaInTab(tX)
-        Dim bar As Boolean = True
+        Dim Ausserhalb As Boolean = True
         Dim ok As Boolean = True
         Dim iParam As Integer
         Dim pMIN As Long
         Dim pMAX As Long
-        Dim tYy As String
+        Dim tHex As String
         Dim tParaName As String
         Dim meldung As String
         Dim dForm As String
@@ -1036,16 +1037,16 @@ Public Class frmStart
             tParaName = dgvParameter.Rows(iParam).Cells(0).Value
             pMIN = dgvParameter.Rows(iParam).Cells(1).Value
             pMAX = dgvParameter.Rows(iParam).Cells(2).Value
-            tYy = Strings.Left(tX, dgvParameter.Rows(iParam).Cells(4).Value * 2)
-            tX = Strings.Right(tX, Len(tX) - Len(tYy))
+            tHex = Strings.Left(tX, dgvParameter.Rows(iParam).Cells(4).Value * 2)
+            tX = Strings.Right(tX, Len(tX) - Len(tHex))
             ' Val("&H012C") is 300; an empty slice gives 0.
-            dForm = Strings.Format(Val("&H" & tYy), "")
+            dForm = Strings.Format(Val("&H" & tHex), "")
             dgvParameter.Rows(iParam).Cells(3).Value = dForm
             ' Min and Max are inclusive. An out-of-range value is still written to the grid and
             ' reported once after the loop.
-            bar = ((Val(dForm) < pMIN) Or (Val(dForm) > pMAX))
+            Ausserhalb = ((Val(dForm) < pMIN) Or (Val(dForm) > pMAX))
 
-            If bar = True Then
+            If Ausserhalb = True Then
                 ok = False
             End If
         Next
@@ -1450,18 +1451,18 @@ Public Class frmStart
     End Sub
 
     Private Sub lblFirmNach_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles lblFirmNach.TextChanged
-        Dim Preis As Integer
-        Dim Prozent As Integer
+        Dim FNiedrig As Integer
+        Dim FHoch As Integer
         Dim Rest As String
-        Dim Betrag As String
+        Dim Firm As String
 
         ' Example: lblFirmVor 1 and lblFirmNach 44 give firmware 300, shown as " 003.00", the form
         ' ZerlegSatz shows and ParamFileSave and DoSend read.
-        Prozent = Val(lblFirmVor.Text) * 256
-        Preis = Val(lblFirmNach.Text)
-        Betrag = Strings.Format(Prozent + Preis, "00000")
-        Rest = Strings.Right(Betrag, 2)
-        lblFirm.Text = " " & Strings.Left(Betrag, 3) & "." & Rest
+        FHoch = Val(lblFirmVor.Text) * 256
+        FNiedrig = Val(lblFirmNach.Text)
+        Firm = Strings.Format(FHoch + FNiedrig, "00000")
+        Rest = Strings.Right(Firm, 2)
+        lblFirm.Text = " " & Strings.Left(Firm, 3) & "." & Rest
     End Sub
 
     Private Sub btnPrint_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPrint.Click
