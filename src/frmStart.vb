@@ -61,9 +61,6 @@ Public Class frmStart
 
             Me.Text = "URO Service Tool"
 
-            Dim mStartTime As Date
-            mStartTime = Now
-
             ' Left 5000 parks the panel off-screen; Left 195 or 165 shows it.
             pnlFirmware.Left = 5000
 
@@ -103,9 +100,6 @@ Public Class frmStart
             mDateiAkt = "NEW.INI"
             lblDateiname.Text = mDateiAkt
             mDataChgd = False
-
-            ' Zeit messen von oben bis hier
-            mStartTime = Now
 
             pnlFirmware.Left = 5000
 
@@ -263,10 +257,8 @@ Public Class frmStart
 
         End If
         SaveSetting("ServTool", "Startup", "Portname", Comm1.PortName)
-        SaveSetting("ServTool", "Startup", "Portname", Comm1.PortName)
         SaveSetting("ServTool", "Startup", "Handshake", CStr(Comm1.Handshake))
         SaveSetting("ServTool", "Startup", "Baudrate", Comm1.BaudRate)
-        SaveSetting("ServTool", "Startup", "Portname", Comm1.PortName)
         If antwort = MsgBoxResult.Yes Then
             Me.Close()
         End If
@@ -407,7 +399,6 @@ Public Class frmStart
         Dim Puffer As String
         Dim Checks As String
         Dim Adresse As Integer
-        Dim Beg As String = "W"
 
         If Comm1.IsOpen = False Then
             OpenComPort()
@@ -466,8 +457,6 @@ Public Class frmStart
     End Sub
 
     Private Sub btnProg_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnProg.Click
-        Dim Beg As String = "P"
-
         If Comm1.IsOpen = False Then
             OpenComPort()
         End If
@@ -535,7 +524,6 @@ Public Class frmStart
     End Sub
 
     Private Sub btnParamdateiSpeichern_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnParamdateiSpeichern.Click
-        Dim mDateiName As String
         Dim mRows As Integer
         Dim mCols As Integer
         Try
@@ -560,7 +548,6 @@ Public Class frmStart
             End If
 
             sbrMeldung.Text = "File saved:  " & sfdParamFile.FileName
-            mDateiName = sfdParamFile.FileName
             SaveSetting("ServTool", "Startup", "Startfile", "")
         Catch ex As Exception
             MsgBox("Error saving file." & ex.Message)
@@ -679,13 +666,11 @@ Public Class frmStart
         Dim sArray() As String
         Dim FNo As Integer
         Dim Line As String = ""
-        Dim Versions(8)
         Dim iParam As Integer
         Dim jParam As Integer
         Dim lParam As Integer = 0
         Dim OK As Boolean
         Dim OKK As Boolean
-        Dim tAlles As String = ""
         Dim tNam As String
         Dim tMin As String
         Dim tMax As String
@@ -706,7 +691,6 @@ Public Class frmStart
             Do Until EOF(FNo)
                 Line = LineInput(FNo)
                 tZeile(lParam) = Line
-                tAlles = tAlles & Line & vbCrLf
                 lParam = lParam + 1
             Loop
             FileClose(FNo)
@@ -956,7 +940,6 @@ Public Class frmStart
     ''' trailer, and ParaInTab takes the parameters from the front.
     ''' </summary>
     Public Sub ZerlegSatz(Sammel As String)
-        Dim Checksumme As Integer
         Dim Puffer As String
         Dim Meldung As String = "NR. OF PARAMETERS ERROR"
         Dim Typ, FHoch, Soft As Integer
@@ -1362,13 +1345,9 @@ Public Class frmStart
     End Sub
 
     Private Sub cmdDiagnose_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cmdDiagnose.Click
-        Dim ticks As Integer
         Dim Puffer As String
-        Dim Command As String
 
         If cmdDiagnose.Text = "Monitor Start" Then
-            ticks = 0
-            Command = "I"
             If Comm1.IsOpen = False Then
                 OpenComPort()
             End If
@@ -1569,7 +1548,6 @@ Public Class frmStart
     End Sub
 
     Private Sub LogFileOpen()
-        mLogFileNr = FreeFile()
         ' Relative name, so the file lands in the current directory shown by btnLog. hh is the
         ' 12-hour hour, so a run twelve hours later in the same minute reuses the name, and Output
         ' mode overwrites it.
