@@ -193,6 +193,12 @@ Public Class frmStart
         pnlFirmware.Left = 5000
     End Sub
 
+    Private Sub txtLCD_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles txtLCD.KeyDown
+        ' The screen selects nothing (SelectionMode.None): its own search for the typed letter
+        ' would throw. The key has reached the form already (KeyPreview).
+        e.Handled = True
+    End Sub
+
     Sub StatusRefresh()
         Dim Baud As String
         Dim Datenbits As String

@@ -33,4 +33,18 @@ Public Class TerminalTests
             Assert.Equal("Monitor Start", f.cmdDiagnose.Text)
         End Using
     End Sub
+
+    <Fact>
+    Public Sub TasteAufDemBildschirmBeendetNichts()
+        Using k As New Kabel, f = Starte(k.Port)
+            ZeigeTerminal(f)
+            Tippe(f, "xyz" & vbCr & vbLf)
+            Warte(Function() CStr(f.txtLCD.Items(0)).StartsWith("xyz"))
+            Dim Taste = GetType(ListBox).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+            Taste.Invoke(f.txtLCD, {Message.Create(f.txtLCD.Handle, &H100, New IntPtr(Keys.X), IntPtr.Zero)})
+            Tippe(f, "x")
+            Warte(Function() CStr(f.txtLCD.Items(1)).StartsWith("x"))
+            Assert.Equal("x".PadRight(80), f.txtLCD.Items(1))
+        End Using
+    End Sub
 End Class
